@@ -1,0 +1,145 @@
+Imports Torrelio.QuestTool.Assessment.Languages
+
+Namespace GlobalSettings
+''' <summary>
+''' One rating step: id, colours and three language-keyed text sets. RatingScaleStepAtt adds
+''' thresholds; StepUnanswered reuses it unchanged.
+''' </summary>
+<CLSCompliant(True)> _
+Public Class RatingStep
+
+    Private rsId As String
+
+    Private rsAcronym As LanguageDependentTextsDictionary
+
+    Private rsName As LanguageDependentTextsDictionary
+
+    Private rsDescription As LanguageDependentTextsDictionary
+
+    Private rsCols As StepColors
+
+    Public Property RatingStepId() As String
+        Get
+            Return rsId
+        End Get
+        Set(ByVal Value As String)
+            rsId = Value
+        End Set
+    End Property
+
+    Public Property Acronym() As LanguageDependentTextsDictionary
+        Get
+            Return rsAcronym
+        End Get
+        Set(ByVal Value As LanguageDependentTextsDictionary)
+            rsAcronym = Value
+        End Set
+    End Property
+
+    Public Property Name() As LanguageDependentTextsDictionary
+        Get
+            Return rsName
+        End Get
+        Set(ByVal Value As LanguageDependentTextsDictionary)
+            rsName = Value
+        End Set
+    End Property
+
+
+    Public Property Description() As LanguageDependentTextsDictionary
+        Get
+            Return rsDescription
+        End Get
+        Set(ByVal Value As LanguageDependentTextsDictionary)
+            rsDescription = Value
+        End Set
+    End Property
+
+
+    Public Property StepColors() As StepColors
+        Get
+            Return rsCols
+        End Get
+        Set(ByVal Value As StepColors)
+            rsCols = Value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Equal means same id, same back and fore RGB values, and matching texts in all three
+    ''' dictionaries. Both steps need StepColors with both colours and all three dictionaries set.
+    ''' </summary>
+    Public Function compareTo(ByVal ratingStepToCompare As RatingStep) As Boolean
+        Dim ratingStep1 As RatingStep = ratingStepToCompare
+        If Not (RatingStepId = ratingStepToCompare.RatingStepId) Then Return False
+        ' And evaluates all three channel comparisons; CompareTo = 0 is plain integer equality.
+        If _
+            Not _
+            ((StepColors.StepBackColor.Red.CompareTo(ratingStep1.StepColors.StepBackColor.Red) = 0) And _
+             (StepColors.StepBackColor.Green.CompareTo(ratingStep1.StepColors.StepBackColor.Green) = 0) And _
+             (StepColors.StepBackColor.Blue.CompareTo(ratingStep1.StepColors.StepBackColor.Blue) = 0)) _
+            Then Return False
+        If _
+            Not _
+            ((StepColors.StepForeColor.Red.CompareTo(ratingStep1.StepColors.StepForeColor.Red) = 0) And _
+             (StepColors.StepForeColor.Green.CompareTo(ratingStep1.StepColors.StepForeColor.Green) = 0) And _
+             (StepColors.StepForeColor.Blue.CompareTo(ratingStep1.StepColors.StepForeColor.Blue) = 0)) _
+            Then Return False
+        'compare langdeptextsict of steps:
+        If Not (Acronym.Count = ratingStep1.Acronym.Count) Then Return False
+        'check each entry for if it has a different text (muss so sein sonst stimmts mit der Reihenfolge nicht):
+        Dim sortedKeysAcronymDict As SortedList = New SortedList
+        ' SortedList orders by key, which makes the result independent of each dictionary's
+        ' enumeration order.
+        For Each de As DictionaryEntry In Acronym
+            sortedKeysAcronymDict.Add(de.Key, de.Value)
+        Next
+        Dim sortedKeysAcronymDict1 As SortedList = New SortedList
+        For Each de As DictionaryEntry In ratingStep1.Acronym
+            sortedKeysAcronymDict1.Add(de.Key, de.Value)
+        Next
+        ' Entries are paired by position in key order; the keys themselves are not compared, only
+        ' the LangText of each paired Lang value.
+        For it As Integer = 0 To sortedKeysAcronymDict.Count - 1
+            ' Values must be Lang; any other type fails the DirectCast.
+            Dim lt As Lang = DirectCast(sortedKeysAcronymDict.GetByIndex(it), Lang)
+            Dim lt1 As Lang = DirectCast(sortedKeysAcronymDict1.GetByIndex(it), Lang)
+            If Not lt.ContentList.LangText.Equals(lt1.ContentList.LangText) Then Return False
+        Next
+        ' Same count check and position-wise text comparison as for Acronym.
+        If Not (Name.Count = ratingStep1.Name.Count) Then Return False
+        'check each entry for if it has a different text (muss so sein sonst stimmts mit der Reihenfolge nicht):
+        Dim sortedKeysNameDict As SortedList = New SortedList
+        For Each de As DictionaryEntry In Name
+            sortedKeysNameDict.Add(de.Key, de.Value)
+        Next
+        Dim sortedKeysNameDict1 As SortedList = New SortedList
+        For Each de As DictionaryEntry In ratingStep1.Name
+            sortedKeysNameDict1.Add(de.Key, de.Value)
+        Next
+        For it As Integer = 0 To sortedKeysNameDict.Count - 1
+            Dim lt As Lang = DirectCast(sortedKeysNameDict.GetByIndex(it), Lang)
+            Dim lt1 As Lang = DirectCast(sortedKeysNameDict1.GetByIndex(it), Lang)
+            If Not lt.ContentList.LangText.Equals(lt1.ContentList.LangText) Then Return False
+        Next
+        ' Description follows the same pattern; the step is equal only after all three text sets
+        ' pass.
+        If Not (Description.Count = ratingStep1.Description.Count) Then Return False
+        'check each entry for if it has a different text (muss so sein sonst stimmts mit der Reihenfolge nicht):
+        Dim sortedKeysDescriptionDict As SortedList = New SortedList
+        For Each de As DictionaryEntry In Description
+            sortedKeysDescriptionDict.Add(de.Key, de.Value)
+        Next
+        Dim sortedKeysDescriptionDict1 As SortedList = New SortedList
+        For Each de As DictionaryEntry In ratingStep1.Description
+            sortedKeysDescriptionDict1.Add(de.Key, de.Value)
+        Next
+        For it As Integer = 0 To sortedKeysDescriptionDict.Count - 1
+            Dim lt As Lang = DirectCast(sortedKeysDescriptionDict.GetByIndex(it), Lang)
+            Dim lt1 As Lang = DirectCast(sortedKeysDescriptionDict1.GetByIndex(it), Lang)
+            If Not lt.ContentList.LangText.Equals(lt1.ContentList.LangText) Then Return False
+        Next
+        Return True
+    End Function
+End Class
+End Namespace

@@ -1,0 +1,141 @@
+Imports System.Collections
+Imports System.Xml
+Imports System.Xml.Serialization
+Imports System.Runtime.Serialization
+Imports System.Security.Permissions
+
+Namespace StandardTextsCapabilityDimension
+''' <summary>
+''' Holds ProcessAttribObject values under String keys, written as ProcessAttribObjectsListEntry
+''' elements sorted by key.
+''' </summary>
+<Serializable()> _
+Public Class ProcessAttribObjectsDictionary
+    Inherits SerializableHashtableDictionary
+
+#Region "Attributes in subclass"
+
+    '----------------------------------------------------------------------
+    ' declaration
+    '----------------------------------------------------------------------
+
+    Private HashtableSerializer As XmlSerializer
+
+#End Region
+
+#Region "Methods in subclass"
+    ''' <summary>
+    ''' The private HashtableSerializer hides the base field of the same name. The base constructor
+    ''' still runs first and builds its own serializer, while the overrides here use this one.
+    ''' XmlSerializer creates instances through this constructor before ReadXml.
+    ''' </summary>
+    Public Sub New()
+        HashtableSerializer = New XmlSerializer(GetType(ProcessAttribObjectsListEntry))
+    End Sub ' New
+
+#Region "Seritaining"
+    'This protected constructor will never be called but is
+    'necessary to satisfy ISerializable
+    Protected Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
+        MyBase.New(info, context)
+        If info Is Nothing Then
+            Throw New ArgumentNullException("info")
+        End If
+        HashtableSerializer = _
+         DirectCast(info.GetValue("hashtableSerializer", _
+          GetType(XmlSerializer)), XmlSerializer)
+    End Sub ' New
+
+
+    <SecurityPermission(SecurityAction.Demand, SerializationFormatter:=True)> _
+    Public Overrides Sub GetObjectData(ByVal info As SerializationInfo, ByVal context As StreamingContext)
+        If info Is Nothing Then
+            Throw New ArgumentNullException("info")
+        End If
+        'Add your custom data which would be your XmlSerializer
+        'object to the SerializationInfo passed in.
+        'Also make sure you call MyBase.GetObjectData
+        'to populate the basic langtext object
+        info.AddValue("hashtableSerializer", HashtableSerializer)
+        MyBase.GetObjectData(info, context)
+
+    End Sub ' GetObjectData
+#End Region
+
+#Region "Writing"
+
+    ''' <summary>
+    ''' Sorting keeps the written order independent of the hashtable's layout, using the current
+    ''' culture's string comparison. Every key must be a String, or CopyTo throws. Every value must
+    ''' be a ProcessAttribObject or Nothing.
+    ''' </summary>
+    Public Overrides Sub WriteXml(ByVal writer As XmlWriter)
+        Dim keyCollection As ICollection = MyBase.Keys
+        ' Count 0 gives an upper bound of -1, which is an empty array, so nothing is written.
+        Dim keysArray As String() = New String(MyBase.Count - 1) {}
+        keyCollection.CopyTo(keysArray, 0)
+        Array.Sort(keysArray)
+        For Each key As String In keysArray
+            ' Custom class to represent the XML.
+            Dim listEntry As New ProcessAttribObjectsListEntry()
+            listEntry.Key = key
+            listEntry.Value = DirectCast(Me(key), ProcessAttribObject)
+
+            HashtableSerializer.Serialize(writer, listEntry)
+        Next
+    End Sub ' WriteXml
+
+#End Region
+
+#Region "Saving"
+
+    ''' <summary>
+    ''' A Nothing reader returns at once. An empty element is consumed and adds nothing. The loop
+    ''' reads only elements named ProcessAttribObjectsListEntry, which must match the entry class
+    ''' name.
+    ''' </summary>
+    Public Overrides Sub ReadXml(ByVal reader As XmlReader)
+        If reader Is Nothing Then
+            Return
+        End If
+        If reader.IsEmptyElement Then
+            reader.Read()
+            Return
+        End If
+
+        'Custom class to represent the XML.
+        Dim listEntry As ProcessAttribObjectsListEntry
+
+        ' Read past the start element so the entries can be read.
+        reader.Read()
+        ' after reading into, the reader.Name is "#whitespace" but we still want to read 
+        ' into the ListEntry's, thus either the whitespace has to be handled in 
+        ' the while loop or you move over the content.
+        reader.MoveToContent()
+
+        ' loop thru the list entries.
+        While Not reader.EOF AndAlso reader.Name = "ProcessAttribObjectsListEntry"
+            'according to the XML the "Read" call handles both: 
+            'reader.ReadEndElement and reader.ReadStartElement("ListEntry")
+            listEntry = DirectCast(HashtableSerializer.Deserialize(reader), ProcessAttribObjectsListEntry)
+            ' A duplicate or Nothing key throws and aborts the load.
+            Me.Add(listEntry.Key, listEntry.Value)
+            ' handle whitespace
+            reader.MoveToContent()
+        End While
+        ' Throws when the loop stopped on a foreign element rather than on the closing tag.
+        reader.ReadEndElement()
+
+    End Sub ' ReadXml
+
+#End Region
+
+#Region "When using xml Schema generation"
+
+#End Region
+
+
+#End Region
+
+End Class
+End Namespace
