@@ -294,6 +294,11 @@ Public NotInheritable Class XMLFileHandling
 
             '' Serialise the object
             serializedStream = serialiseObject(objectToSerialize)
+            '' Without zip and encryption the file is the plain XML
+            If Not zippedAndEncrypted Then
+                File.WriteAllBytes(writingPath, serializedStream.ToArray())
+                Return
+            End If
             '' Zip the serialized stream
             Dim zippedStream As MemoryStream = doZipStream(serializedStream, "Assessment.xml")
             '' Encrypt the zipped stream
@@ -353,6 +358,7 @@ Public NotInheritable Class XMLFileHandling
 
     '<summary>Deserialize the file into the object that was passed with possibly unzip and unencrypt in intermediate steps</summary>
     Public Shared Function deserializeObject(ByVal deserializedObject As Object, ByVal readingPath As String, ByVal isZippedAndEncrypted As Boolean) As Object
+        If Not isZippedAndEncrypted Then Return deserialiseObject(deserializedObject, readingPath)
         Dim temporaryFile As String
         temporaryFile = System.IO.Path.GetTempFileName()
 

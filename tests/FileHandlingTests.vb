@@ -25,4 +25,19 @@ Public Class FileHandlingTests
         TestAssessment.AssertSameGraph(saved, opened, "QuestAssessment")
     End Sub
 
+    <Fact>
+    Public Sub SavedPlainFileIsUtf8XmlThatOpensAgain()
+        Dim path As String = IO.Path.Combine(folder, "plain.xml")
+        Dim saved As QuestAssessment = TestAssessment.Build()
+
+        XMLFileHandling.serializeObject(saved, path, False)
+        Dim document As XDocument = XDocument.Load(path)
+        Assert.Equal("QuestAssessment", document.Root.Name.LocalName)
+        Assert.Equal("utf-8", document.Declaration.Encoding)
+
+        Dim opened = XMLFileHandling.deserializeObject(New QuestAssessment(), path, False)
+        TestAssessment.AssertSameGraph(saved, opened, "QuestAssessment")
+        Assert.Null(XMLFileHandling.deserializeObject(New QuestAssessment(), path, True))
+    End Sub
+
 End Class
