@@ -22,18 +22,19 @@ Imports Xunit
 ''' </summary>
 Public Module TestAssessment
 
-    Private counter As Integer
-
-    ''' <summary>Sets every writable String, number and Boolean property to a distinct value.</summary>
+    ''' <summary>
+    ''' Sets every writable String, number and Boolean property to a value made from its name and the
+    ''' tag, so that the same tag gives the same values.
+    ''' </summary>
     Public Function Fill(Of T)(ByVal target As T, ByVal tag As String) As T
         For Each p As PropertyInfo In target.GetType().GetProperties()
             If Not p.CanWrite OrElse p.GetIndexParameters().Length > 0 Then Continue For
-            counter += 1
+            Dim number As Integer = (p.Name & tag).Sum(Function(ch) AscW(ch)) Mod 1000
             Select Case Type.GetTypeCode(p.PropertyType)
                 Case TypeCode.String : p.SetValue(target, p.Name & "-" & tag)
-                Case TypeCode.Int16 : p.SetValue(target, CShort(counter Mod 256))
-                Case TypeCode.Int32 : p.SetValue(target, counter)
-                Case TypeCode.Double : p.SetValue(target, counter + 0.25)
+                Case TypeCode.Int16 : p.SetValue(target, CShort(number))
+                Case TypeCode.Int32 : p.SetValue(target, number)
+                Case TypeCode.Double : p.SetValue(target, number + 0.25)
                 Case TypeCode.Boolean : p.SetValue(target, True)
             End Select
         Next
