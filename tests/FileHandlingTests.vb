@@ -1,7 +1,6 @@
 Imports System.IO
 Imports Torrelio.QuestTool.Assessment.FixTexts02
 Imports Torrelio.QuestTool.Assessment.Languages
-Imports Torrelio.QuestTool.Assessment.LayoutAreaDefinitions
 Imports Xunit
 
 Public Class FileHandlingTests

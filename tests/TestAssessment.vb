@@ -78,10 +78,6 @@ Public Module TestAssessment
             .StepUnanswered = TextsOf(New StepUnanswered(), "u")}
     End Function
 
-    Private Function Part(Of T As IAssessmentPart)(ByVal assessmentPart As T, ByVal tag As String) As T
-        Return Fill(assessmentPart, tag)
-    End Function
-
     Private Function SpecificTexts(ByVal tag As String) As SpecificTextsDictionary
         Dim d As New SpecificTextsDictionary()
         Dim entry As SpecificText = Fill(New SpecificText(), tag)
@@ -103,7 +99,7 @@ Public Module TestAssessment
     End Function
 
     Private Function Settings() As GlobalAssessmentSettings
-        Dim gs As GlobalAssessmentSettings = Part(New GlobalAssessmentSettings(), "gs")
+        Dim gs As GlobalAssessmentSettings = Fill(New GlobalAssessmentSettings(), "gs")
         gs.ContainedLanguages = TwoLanguages()
         Dim sl As Slider = Fill(New Slider(), "s")
         sl.Acronym = Texts("sl acr")
@@ -123,21 +119,21 @@ Public Module TestAssessment
     End Function
 
     Private Function Areas(ByVal tag As String) As LayoutAreas
-        Dim las As LayoutAreas = Part(New LayoutAreas(), tag)
+        Dim las As LayoutAreas = Fill(New LayoutAreas(), tag)
         las.LayoutAreaDictionary = New LayoutAreaDictionary()
         las.LayoutAreaDictionary.Add("LA-" & tag, Fill(New LayoutArea(), tag))
         Return las
     End Function
 
     Private Function Definition(ByVal tag As String) As LayoutDefinition
-        Dim ld As LayoutDefinition = Part(New LayoutDefinition(), tag)
+        Dim ld As LayoutDefinition = Fill(New LayoutDefinition(), tag)
         ld.AreaLayoutList = New AreaLayoutDictionary()
         ld.AreaLayoutList.Add("AL-" & tag, Fill(New AreaLayout(), tag))
         Return ld
     End Function
 
     Private Function Fixed() As FixTexts
-        Dim ft As FixTexts = Part(New FixTexts(), "ft")
+        Dim ft As FixTexts = Fill(New FixTexts(), "ft")
         ft.ContainedLanguages = TwoLanguages()
         ft.FixTextsList = New FixTextsDictionary()
         Dim entry As FixText = Fill(New FixText(), "ft")
@@ -151,14 +147,14 @@ Public Module TestAssessment
     End Function
 
     Private Function TextFields(ByVal tag As String) As SpecificTextFields
-        Dim stf As SpecificTextFields = Part(New SpecificTextFields(), tag)
+        Dim stf As SpecificTextFields = Fill(New SpecificTextFields(), tag)
         stf.SpecificTextFieldsList = New SpecificTextFieldsDictionary()
         stf.SpecificTextFieldsList.Add("STF-" & tag, Fill(New SpecificTextField(), tag))
         Return stf
     End Function
 
     Private Function Fields() As UserFields
-        Dim uf As UserFields = Part(New UserFields(), "uf")
+        Dim uf As UserFields = Fill(New UserFields(), "uf")
         uf.ContainedLanguages = TwoLanguages()
         Dim field As UserField = Fill(New UserField(), "uf")
         field.Tooltip = Texts("tip")
@@ -170,7 +166,7 @@ Public Module TestAssessment
     End Function
 
     Private Function CapabilityTexts() As StandardTextsCD
-        Dim cd As StandardTextsCD = Part(New StandardTextsCD(), "cd")
+        Dim cd As StandardTextsCD = Fill(New StandardTextsCD(), "cd")
         cd.ContainedLanguages = TwoLanguages()
         cd.PopupTypesList = PopupTypes()
         Dim attribObject As ProcessAttribObject = Fill(New ProcessAttribObject(), "pao")
@@ -185,7 +181,7 @@ Public Module TestAssessment
     End Function
 
     Private Function ProcessTexts() As StandardTextsPD
-        Dim pd As StandardTextsPD = Part(New StandardTextsPD(), "pd")
+        Dim pd As StandardTextsPD = Fill(New StandardTextsPD(), "pd")
         pd.ContainedLanguages = TwoLanguages()
         pd.StandardName = Texts("standard")
         pd.StandardDescription = Texts("description")
@@ -223,7 +219,7 @@ Public Module TestAssessment
     End Function
 
     Private Function UserValues() As UserData
-        Dim ud As UserData = Part(New UserData(), "ud")
+        Dim ud As UserData = Fill(New UserData(), "ud")
         Dim values As New UserValueDictionary()
         values.Add("assessed", Fill(New UserValue(), "uv"))
         ud.UserDataListProcesses = New UserDataProcessesDictionary()
@@ -240,7 +236,7 @@ Public Module TestAssessment
     End Function
 
     Private Function Charts() As AssessmentCharts
-        Dim ac As AssessmentCharts = Part(New AssessmentCharts(), "ac")
+        Dim ac As AssessmentCharts = Fill(New AssessmentCharts(), "ac")
         ac.ContainedLanguages = TwoLanguages()
         Dim ch As AssessmentChart = Fill(New AssessmentChart(), "c1")
         ch.ChartName = Texts("ch")
