@@ -39,7 +39,7 @@ Public Class SerializableHashtableDictionary
         If info Is Nothing Then
             Throw New ArgumentNullException("info")
         End If
-        HashtableSerializer = DirectCast(info.GetValue("hashtableSerializer", GetType(XmlSerializer)), XmlSerializer)
+        HashtableSerializer = New XmlSerializer(GetType(ListEntry))
     End Sub ' New
 
     <SecurityPermission(SecurityAction.Demand, SerializationFormatter:=True)> _
@@ -47,11 +47,10 @@ Public Class SerializableHashtableDictionary
         If info Is Nothing Then
             Throw New ArgumentNullException("info")
         End If
-        'Add your custom data which would be your XmlSerializer
-        'object to the SerializationInfo passed in.
+        'The XmlSerializer is not serializable, so it is not added;
+        'the serialization constructor builds a new one.
         'Also make sure you call MyBase.GetObjectData
         'to populate the basic langtext object
-        info.AddValue("hashtableSerializer", HashtableSerializer)
         MyBase.GetObjectData(info, context)
 
     End Sub ' GetObjectData

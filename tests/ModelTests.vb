@@ -1,3 +1,5 @@
+Imports System.IO
+Imports System.Runtime.Serialization.Formatters.Binary
 Imports Torrelio.QuestTool.Assessment.Charting
 Imports Torrelio.QuestTool.Assessment.GlobalSettings
 Imports Torrelio.QuestTool.Assessment.Languages
@@ -62,6 +64,23 @@ Public Class ModelTests
         Dim chart As AssessmentChart = TestAssessment.Build().AssessmentCharts.AssessmentChartsList("C1")
 
         TestAssessment.AssertSameGraph(chart, New AssessmentChart(chart), "AssessmentChart")
+    End Sub
+
+    <Fact>
+    Public Sub EveryDictionaryComesBackFromBinarySerialization()
+        Dim formatter As New BinaryFormatter()
+        For Each dictionaryType As Type In GetType(SerializableHashtableDictionary).Assembly.GetTypes()
+            If Not GetType(SerializableHashtableDictionary).IsAssignableFrom(dictionaryType) Then Continue For
+            Dim dictionary As Hashtable = CType(Activator.CreateInstance(dictionaryType), Hashtable)
+            dictionary.Add("key", "value")
+            Dim stream As New MemoryStream()
+            formatter.Serialize(stream, dictionary)
+            stream.Position = 0
+
+            Dim copy As Hashtable = CType(formatter.Deserialize(stream), Hashtable)
+            Assert.IsType(dictionaryType, copy)
+            Assert.Equal("value", CStr(copy("key")))
+        Next
     End Sub
 
 End Class

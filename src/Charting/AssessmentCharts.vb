@@ -192,20 +192,17 @@ Namespace Charting
             MyBase.New(info, context)
             If info Is Nothing Then Throw New ArgumentNullException("info")
 
-            'Deserialize serializer type object. 
-            HashtableSerializer = CType(info.GetValue _
-            ("hashtableSerializer", GetType(XmlSerializer)), XmlSerializer)
+            'The serializer is not serialized; a new one is built.
+            HashtableSerializer = New XmlSerializer(GetType(AssessmentChartsListEntry))
 
         End Sub
 
-        ' Serialize the serializer type object. 
+        ' The serializer type object is not serializable and is left out.
         <Security.Permissions.SecurityPermission(Security.Permissions.SecurityAction.Demand, SerializationFormatter:=True)>
         Public Overrides Sub GetObjectData(ByVal info As Runtime.Serialization.SerializationInfo, ByVal context As Runtime.Serialization.StreamingContext)
 
             If info Is Nothing Then Throw New ArgumentNullException("info")
 
-            ' The name "hashtableSerializer" must match the one the protected constructor reads.
-            info.AddValue("hashtableSerializer", HashtableSerializer)
             MyBase.GetObjectData(info, context)
         End Sub
 

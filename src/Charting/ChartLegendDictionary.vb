@@ -29,8 +29,7 @@ Namespace Charting
 
 
   ''' <summary>
-  ''' The serializer is read back under the key "hashtableSerializer". GetObjectData must store it
-  ''' under the same key.
+  ''' The serializer is not serializable, so GetObjectData leaves it out and it is built anew here.
   ''' </summary>
   Protected Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
     MyBase.new(info, context)
@@ -39,13 +38,13 @@ Namespace Charting
       Throw New ArgumentNullException("info")
     End If
 
-    Me.HashtableSerializer = CType(info.GetValue("hashtableSerializer", GetType(XmlSerializer)), XmlSerializer)
+    Me.HashtableSerializer = New XmlSerializer(GetType(ChartLegendListEntry))
   End Sub
 
 
   ''' <summary>
-  ''' Callers need the serialization formatter permission. The serializer is stored under the key
-  ''' the serialization constructor reads.
+  ''' Callers need the serialization formatter permission. The serializer is not stored; the
+  ''' serialization constructor builds a new one.
   ''' </summary>
   <SecurityPermission(SecurityAction.Demand, SerializationFormatter:=true)> _
   Public Overrides Sub GetObjectData(ByVal info As SerializationInfo, ByVal context As StreamingContext)
@@ -53,7 +52,6 @@ Namespace Charting
       Throw New ArgumentNullException("info")
     End If
 
-    info.AddValue("hashtableSerializer", Me.HashtableSerializer)
     MyBase.GetObjectData(info, context)
   End Sub
 

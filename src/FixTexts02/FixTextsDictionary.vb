@@ -35,11 +35,11 @@ Public Class FixTextsDictionary
             Throw New ArgumentNullException("info")
         End If
 
-        Me.HashtableSerializer = CType(info.GetValue("hashtableSerializer", GetType(XmlSerializer)), XmlSerializer)
+        Me.HashtableSerializer = New XmlSerializer(GetType(FixTextListEntry))
     End Sub
 
     ''' <summary>
-    ''' Stores the serializer under the key the serialization constructor reads back.
+    ''' The serializer is not stored; the serialization constructor builds a new one.
     ''' </summary>
     <SecurityPermission(SecurityAction.Demand, SerializationFormatter:=true)> _
     Public Overrides Sub GetObjectData(ByVal info As SerializationInfo, ByVal context As StreamingContext)
@@ -47,7 +47,6 @@ Public Class FixTextsDictionary
             Throw New ArgumentNullException("info")
         End If
 
-        info.AddValue("hashtableSerializer", Me.HashtableSerializer)
         MyBase.GetObjectData(info, context)
     End Sub
 

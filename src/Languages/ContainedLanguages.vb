@@ -154,21 +154,17 @@ Namespace Languages
             If info Is Nothing Then Throw New _
             ArgumentNullException("info")
 
-            'Deserialize serializer type object. 
-            HashtableSerializer = CType(info.GetValue _
-            ("hashtableSerializer", GetType(XmlSerializer)), XmlSerializer)
+            'The serializer is not serialized; a new one is built.
+            HashtableSerializer = New XmlSerializer(GetType(LanguageListEntry))
 
         End Sub
 
-        ' Serialize the serializer type object. 
+        ' The serializer type object is not serializable and is left out.
         <Security.Permissions.SecurityPermission(Security.Permissions.SecurityAction.Demand, SerializationFormatter:=True)>
         Public Overrides Sub GetObjectData(ByVal info As Runtime.Serialization.SerializationInfo, ByVal context As Runtime.Serialization.StreamingContext)
 
             If info Is Nothing Then Throw New ArgumentNullException("info")
 
-            ' The name "hashtableSerializer" must match the one read back in the protected
-            ' constructor, or deserialization cannot find the value.
-            info.AddValue("hashtableSerializer", HashtableSerializer)
             MyBase.GetObjectData(info, context)
         End Sub
 

@@ -26,8 +26,8 @@ Public Class AreaLayoutDictionary
 
         End If
 
-        ' The key must match the one written in GetObjectData.
-        HashtableSerializer = CType(info.GetValue("hashtableSerializer", GetType(XmlSerializer)), XmlSerializer)
+        ' The serializer is not serializable, so GetObjectData leaves it out and it is built anew.
+        HashtableSerializer = New XmlSerializer(GetType(AreaLayoutListEntry))
 
     End Sub
     <SecurityPermission(SecurityAction.Demand, SerializationFormatter:=True)> _
@@ -39,7 +39,6 @@ Public Class AreaLayoutDictionary
 
         End If
 
-        info.AddValue("hashtableSerializer", HashtableSerializer)
 
         MyBase.GetObjectData(info, context)
 

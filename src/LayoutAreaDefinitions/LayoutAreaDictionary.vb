@@ -24,8 +24,8 @@ Public Class LayoutAreaDictionary
 
         End If
 
-        ' The key must equal the name used in GetObjectData.
-        HashtableSerializer = CType(info.GetValue("hashtableSerializer", GetType(XmlSerializer)), XmlSerializer)
+        ' The serializer is not serializable, so GetObjectData leaves it out and it is built anew.
+        HashtableSerializer = New XmlSerializer(GetType(LayoutAreaListEntry))
 
     End Sub
     <SecurityPermission(SecurityAction.Demand, SerializationFormatter:=True)> _
@@ -37,7 +37,6 @@ Public Class LayoutAreaDictionary
 
         End If
 
-        info.AddValue("hashtableSerializer", HashtableSerializer)
 
         MyBase.GetObjectData(info, context)
 

@@ -49,8 +49,7 @@ Public Class SpecificTextFieldsDictionary
       Throw New ArgumentNullException("info")
     End If
     HashtableSerializer = _
-     DirectCast(info.GetValue("hashtableSerializer", _
-      GetType(XmlSerializer)), XmlSerializer)
+     New XmlSerializer(GetType(SpecificTextFieldListEntry))
   End Sub ' New
 
   <SecurityPermission(SecurityAction.Demand, SerializationFormatter:=True)> _
@@ -58,11 +57,10 @@ Public Class SpecificTextFieldsDictionary
     If info Is Nothing Then
       Throw New ArgumentNullException("info")
     End If
-    'Add your custom data which would be your XmlSerializer
-    'object to the SerializationInfo passed in.
+    'The XmlSerializer is not serializable, so it is not added;
+    'the serialization constructor builds a new one.
     'Also make sure you call MyBase.GetObjectData
     'to populate the basic langtext object
-    info.AddValue("hashtableSerializer", HashtableSerializer)
     MyBase.GetObjectData(info, context)
 
   End Sub ' GetObjectData

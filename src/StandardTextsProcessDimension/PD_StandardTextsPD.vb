@@ -547,10 +547,8 @@ Namespace StandardTextsProcessDimension
 			If info Is Nothing Then
 				Throw New System.ArgumentNullException("info")
 			End If
-			' The key must match the one written in GetObjectData. GetValue throws
-			' SerializationException if it is not present.
-			HashtableSerializer = CType(info.GetValue("hashtableSerializer", _
-			  GetType(XmlSerializer)), XmlSerializer)
+			' The serializer is not serializable, so GetObjectData leaves it out and it is built anew.
+			HashtableSerializer = New XmlSerializer(GetType(ProcessObjectListEntry))
 		End Sub
 
 		''' <summary>
@@ -562,7 +560,6 @@ Namespace StandardTextsProcessDimension
 			If info Is Nothing Then
 				Throw New System.ArgumentNullException("info")
 			End If
-			info.AddValue("hashtableSerializer", HashtableSerializer)
 			MyBase.GetObjectData(info, context)
 		End Sub
 

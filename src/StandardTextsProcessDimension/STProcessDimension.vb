@@ -170,28 +170,26 @@ Namespace StandardTextsProcessDimension
 
         ''' <summary>
         ''' Deserialization constructor. VB requires the base constructor call to come first, so the
-        ''' null check runs only after the base has read from info. The serializer is restored under
-        ''' the same name that GetObjectData stores it with; renaming one without the other breaks
-        ''' restoring.
+        ''' null check runs only after the base has read from info. The serializer is not
+        ''' serializable, so GetObjectData leaves it out and it is built anew here.
         ''' </summary>
         Protected Sub New(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
             MyBase.New(info, context)
             If info Is Nothing Then
                 Throw New ArgumentNullException("info")
             End If
-            Me.HashtableSerializer = DirectCast(info.GetValue("hashtableSerializer", GetType(XmlSerializer)), XmlSerializer)
+            Me.HashtableSerializer = New XmlSerializer(GetType(DeletedProcessListEntry))
         End Sub
 
         ''' <summary>
-        ''' Demands serialization-formatter permission from callers. The serializer is added before
-        ''' the base data under "hashtableSerializer", which must match the constructor above.
+        ''' Demands serialization-formatter permission from callers. The serializer is not added;
+        ''' the constructor above builds a new one.
         ''' </summary>
         <Security.Permissions.SecurityPermissionAttribute(Security.Permissions.SecurityAction.Demand, SerializationFormatter:=True)>
         Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
             If info Is Nothing Then
                 Throw New ArgumentNullException("info")
             End If
-            info.AddValue("hashtableSerializer", Me.HashtableSerializer)
             MyBase.GetObjectData(info, context)
         End Sub
         ''' <summary>
@@ -611,15 +609,14 @@ Namespace StandardTextsProcessDimension
         End Sub
 
         ''' <summary>
-        ''' Restores the serializer that GetObjectData stores under "hashtableSerializer"; the two
-        ''' names must match.
+        ''' Builds a new serializer, since GetObjectData does not store the serializer.
         ''' </summary>
         Protected Sub New(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
             MyBase.New(info, context)
             If info Is Nothing Then
                 Throw New ArgumentNullException("info")
             End If
-            Me.HashtableSerializer = DirectCast(info.GetValue("hashtableSerializer", GetType(XmlSerializer)), XmlSerializer)
+            Me.HashtableSerializer = New XmlSerializer(GetType(GQuestionListEntry))
         End Sub
 
         <Security.Permissions.SecurityPermissionAttribute(Security.Permissions.SecurityAction.Demand, SerializationFormatter:=True)>
@@ -627,7 +624,6 @@ Namespace StandardTextsProcessDimension
             If info Is Nothing Then
                 Throw New ArgumentNullException("info")
             End If
-            info.AddValue("hashtableSerializer", Me.HashtableSerializer)
             MyBase.GetObjectData(info, context)
         End Sub
         ''' <summary>
@@ -1145,7 +1141,7 @@ Public Class ProcessesDictionary : Inherits SerializableHashtableDictionary
             If info Is Nothing Then
                 Throw New ArgumentNullException("info")
             End If
-            Me.HashtableSerializer = DirectCast(info.GetValue("hashtableSerializer", GetType(XmlSerializer)), XmlSerializer)
+            Me.HashtableSerializer = New XmlSerializer(GetType(ProcessListEntry))
         End Sub
 
         <Security.Permissions.SecurityPermissionAttribute(Security.Permissions.SecurityAction.Demand, SerializationFormatter:=True)>
@@ -1153,7 +1149,6 @@ Public Class ProcessesDictionary : Inherits SerializableHashtableDictionary
             If info Is Nothing Then
                 Throw New ArgumentNullException("info")
             End If
-            info.AddValue("hashtableSerializer", Me.HashtableSerializer)
             MyBase.GetObjectData(info, context)
         End Sub
         ''' <summary>

@@ -453,10 +453,8 @@ Namespace UserFieldDefinitions
 			If info Is Nothing Then
 				Throw New System.ArgumentNullException("info")
 			End If
-			' The key must match the one written in GetObjectData, otherwise GetValue throws
-			' SerializationException.
-			HashtableSerializer = CType(info.GetValue("hashtableSerializer", _
-			  GetType(XmlSerializer)), XmlSerializer)
+			' The serializer is not serializable, so GetObjectData leaves it out and it is built anew.
+			HashtableSerializer = New XmlSerializer(GetType(UserFieldsListEntry))
 		End Sub
 
 		' Serialization function.
@@ -465,7 +463,6 @@ Namespace UserFieldDefinitions
 			If info Is Nothing Then
 				Throw New System.ArgumentNullException("info")
 			End If
-			info.AddValue("hashtableSerializer", HashtableSerializer)
 			MyBase.GetObjectData(info, context)
 		End Sub
 

@@ -24,13 +24,12 @@ Namespace UserInput
         Protected Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
             MyBase.New(info, context)
             If info Is Nothing Then Throw New ArgumentNullException("info")
-            HashtableSerializer = CType(info.GetValue("hashtableSerializer", GetType(XmlSerializer)), XmlSerializer)
+            HashtableSerializer = New XmlSerializer(GetType(UserValueListEntry))
         End Sub
 
         <Security.Permissions.SecurityPermission(Security.Permissions.SecurityAction.Demand, SerializationFormatter:=True)> _
         Public Overrides Sub GetObjectData(ByVal info As SerializationInfo, ByVal context As StreamingContext)
             If info Is Nothing Then Throw New ArgumentNullException("info")
-            info.AddValue("hashtableSerializer", HashtableSerializer)
             MyBase.GetObjectData(info, context)
         End Sub
 
