@@ -1,6 +1,7 @@
 Imports System.IO
 Imports Torrelio.QuestTool.Assessment.FixTexts02
 Imports Torrelio.QuestTool.Assessment.Languages
+Imports Torrelio.QuestTool.Assessment.UserInput
 Imports Xunit
 
 Public Class FileHandlingTests
@@ -40,6 +41,12 @@ Public Class FileHandlingTests
         Dim opened = XMLFileHandling.deserializeObject(New QuestAssessment(), path, False)
         TestAssessment.AssertSameGraph(saved, opened, "QuestAssessment")
         Assert.Null(XMLFileHandling.deserializeObject(New QuestAssessment(), path, True))
+
+        Dim values As New ProcessUserValues With {.UserValue = New UserValueDictionary()}
+        values.UserValue.Add("PA1", New UserValue With {.UserFieldId = "PA1", .TextValue = "rated"})
+        XMLFileHandling.serializeObject(values, path, False)
+        Dim openedValues As ProcessUserValues = XMLFileHandling.deserializeObject(New ProcessUserValues(), path, False)
+        Assert.Equal("rated", CType(openedValues.UserValue("PA1"), UserValue).TextValue)
     End Sub
 
     <Fact>

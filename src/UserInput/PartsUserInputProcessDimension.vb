@@ -52,10 +52,9 @@ Namespace UserInput
 		Private UDPValue As UserValueDictionary
 
 		''' <summary>
-		''' The XmlElement attribute maps entries to the UserValue type while the property holds a
-		''' UserValueDictionary.
+		''' The XmlElement attribute maps the element to the UserValueDictionary the property holds.
 		''' </summary>
-		<XmlElement(Type:=GetType(UserValue))> _
+		<XmlElement(Type:=GetType(UserValueDictionary))> _
 		Public Property UserValue() As UserValueDictionary
 			Get
 				UserValue = UDPValue
