@@ -55,10 +55,10 @@ Public NotInheritable Class XMLFileHandling
     Private Shared Function deserialiseObject(ByVal deserializedObject As Object, ByVal readingPath As String) As Object
 
         Try
-            Dim reader As New StreamReader(readingPath)
-            Dim x As New XmlSerializer(deserializedObject.GetType)
-            deserializedObject = x.Deserialize(reader)
-            reader.Close()
+            Using reader As New StreamReader(readingPath)
+                Dim x As New XmlSerializer(deserializedObject.GetType)
+                deserializedObject = x.Deserialize(reader)
+            End Using
         Catch ex As FileNotFoundException
             Return Nothing
         Catch ex As Exception
@@ -239,34 +239,35 @@ Public NotInheritable Class XMLFileHandling
         Dim msoOut As New MemoryStream()
 
         Try
-            Dim fsIn As New FileStream(readingPath, FileMode.Open, FileAccess.Read)
+            Using fsIn As New FileStream(readingPath, FileMode.Open, FileAccess.Read)
 
-            Dim DES As TripleDESCryptoServiceProvider = New TripleDESCryptoServiceProvider()
-            Dim encryptor As ICryptoTransform
-            DES.Key = ByteKey
-            DES.IV = ByteIV
+                Dim DES As TripleDESCryptoServiceProvider = New TripleDESCryptoServiceProvider()
+                Dim encryptor As ICryptoTransform
+                DES.Key = ByteKey
+                DES.IV = ByteIV
 
-            encryptor = DES.CreateDecryptor()
+                encryptor = DES.CreateDecryptor()
 
-            Dim encStream As New CryptoStream(fsIn, encryptor, CryptoStreamMode.Read)
+                Dim encStream As New CryptoStream(fsIn, encryptor, CryptoStreamMode.Read)
 
-            Dim size As Integer = 2048
-            Dim data() As Byte = New Byte(2048) {}
+                Dim size As Integer = 2048
+                Dim data() As Byte = New Byte(2048) {}
 
-            While True
-                size = encStream.Read(data, 0, data.Length)
-                If (size > 0) Then
-                    msoOut.Write(data, 0, size)
-                Else
-                    Exit While
-                End If
-            End While
+                While True
+                    size = encStream.Read(data, 0, data.Length)
+                    If (size > 0) Then
+                        msoOut.Write(data, 0, size)
+                    Else
+                        Exit While
+                    End If
+                End While
 
-            encStream.Close()
-            fsIn.Close()
+                encStream.Close()
+                fsIn.Close()
 
-            encryptor.Dispose()
-            DES.Clear()
+                encryptor.Dispose()
+                DES.Clear()
+            End Using
         Catch e As Exception
             msoOut.Close()
             Return New MemoryStream
@@ -304,13 +305,14 @@ Public NotInheritable Class XMLFileHandling
             '' Encrypt the zipped stream
             Dim encryptedZippedStream As MemoryStream = encryptFile(zippedStream)
             '' Save the file to disc.
-            Dim fs As New FileStream(writingPath, FileMode.Create)
-            encryptedZippedStream.WriteTo(fs)
+            Using fs As New FileStream(writingPath, FileMode.Create)
+                encryptedZippedStream.WriteTo(fs)
 
-            fs.Flush()
-            zippedStream.Close()
-            serializedStream.Close()
-            fs.Close()
+                fs.Flush()
+                zippedStream.Close()
+                serializedStream.Close()
+                fs.Close()
+            End Using
 
         Catch ex As Exception
             Dim msg As String = ""
