@@ -98,12 +98,13 @@ Public Class RatingStep
         For Each de As DictionaryEntry In ratingStep1.Acronym
             sortedKeysAcronymDict1.Add(de.Key, de.Value)
         Next
-        ' Entries are paired by position in key order; the keys themselves are not compared, only
-        ' the LangText of each paired Lang value.
+        ' Entries are paired by position in key order; the keys and the LangText of each paired Lang
+        ' value must both match.
         For it As Integer = 0 To sortedKeysAcronymDict.Count - 1
             ' Values must be Lang; any other type fails the DirectCast.
             Dim lt As Lang = DirectCast(sortedKeysAcronymDict.GetByIndex(it), Lang)
             Dim lt1 As Lang = DirectCast(sortedKeysAcronymDict1.GetByIndex(it), Lang)
+            If Not sortedKeysAcronymDict.GetKey(it).Equals(sortedKeysAcronymDict1.GetKey(it)) Then Return False
             If Not lt.ContentList.LangText.Equals(lt1.ContentList.LangText) Then Return False
         Next
         ' Same count check and position-wise text comparison as for Acronym.
@@ -120,6 +121,7 @@ Public Class RatingStep
         For it As Integer = 0 To sortedKeysNameDict.Count - 1
             Dim lt As Lang = DirectCast(sortedKeysNameDict.GetByIndex(it), Lang)
             Dim lt1 As Lang = DirectCast(sortedKeysNameDict1.GetByIndex(it), Lang)
+            If Not sortedKeysNameDict.GetKey(it).Equals(sortedKeysNameDict1.GetKey(it)) Then Return False
             If Not lt.ContentList.LangText.Equals(lt1.ContentList.LangText) Then Return False
         Next
         ' Description follows the same pattern; the step is equal only after all three text sets
@@ -137,6 +139,7 @@ Public Class RatingStep
         For it As Integer = 0 To sortedKeysDescriptionDict.Count - 1
             Dim lt As Lang = DirectCast(sortedKeysDescriptionDict.GetByIndex(it), Lang)
             Dim lt1 As Lang = DirectCast(sortedKeysDescriptionDict1.GetByIndex(it), Lang)
+            If Not sortedKeysDescriptionDict.GetKey(it).Equals(sortedKeysDescriptionDict1.GetKey(it)) Then Return False
             If Not lt.ContentList.LangText.Equals(lt1.ContentList.LangText) Then Return False
         Next
         Return True
