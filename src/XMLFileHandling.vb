@@ -5,7 +5,7 @@ Imports System.Security.Cryptography
 Imports System.Text
 Imports System.Xml.Serialization
 Imports ICSharpCode.SharpZipLib.Zip
-Imports ICSharpCode.SharpZipLib.Checksums
+Imports ICSharpCode.SharpZipLib.Checksum
 
 Public NotInheritable Class XMLFileHandling
 #Region "Private constants"

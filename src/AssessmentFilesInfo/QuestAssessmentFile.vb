@@ -1,6 +1,5 @@
 Imports System.Xml.Serialization
 Imports Torrelio.QuestTool.Assessment.Languages
-Imports Torrelio.QuestTool.Assessment.UserInput.Assessment
 Imports Torrelio.QuestTool.Assessment.Charting
 Imports Torrelio.QuestTool.Assessment.UserInput.RegisteredMasters
 
