@@ -46,12 +46,11 @@ Public Class RatingScalePractice
     Public Function compareTo(ByVal ratingScalePracticeToCheck As RatingScalePractice) As Boolean
         ' Both scales need RatingScaleSteps set; a Nothing argument fails with a
         ' NullReferenceException on the next line.
-        Dim ratingScalePractice1 As RatingScalePractice = ratingScalePracticeToCheck
         ' The count is checked first, so scales of different length are rejected before any step
         ' is compared.
-        If Not (StepAmount = ratingScalePractice1.StepAmount) Then Return False
+        If Not (StepAmount = ratingScalePracticeToCheck.StepAmount) Then Return False
         ' Step equality is left to RatingScaleSteps.compareTo.
-        If Not (RatingScaleSteps.compareTo(ratingScalePractice1.RatingScaleSteps)) Then Return False
+        If Not (RatingScaleSteps.compareTo(ratingScalePracticeToCheck.RatingScaleSteps)) Then Return False
         Return True
     End Function
 End Class

@@ -52,7 +52,7 @@ Public Class RatingScaleProcessControl
 #Region "Methods"
 
     ''' <summary>
-    ''' Compares THIS with the ratingscaleProcessControl 'ratingScaleProzessControlToCompare'
+    ''' Compares THIS with the ratingscaleProcessControl 'ratingScaleProcessControlToCheck'
     ''' </summary>
     ''' <param name="ratingScaleProcessControlToCheck"></param>
     ''' <returns>
@@ -61,15 +61,13 @@ Public Class RatingScaleProcessControl
     ''' <remarks></remarks>
   Public Function compareTo(ByVal ratingScaleProcessControlToCheck As RatingScaleProcessControl) As Boolean
 
-        Dim ratingScaleProcessControlToCompare As RatingScaleProcessControl = ratingScaleProcessControlToCheck
-
         ' The cheap count check runs first. RatingScaleSteps must be set on this instance for the
         ' step comparison.
-        If Not Me.StepAmount = ratingScaleProcessControlToCompare.StepAmount Then
+        If Not Me.StepAmount = ratingScaleProcessControlToCheck.StepAmount Then
       Return False
     End If
     ' Steps are compared by position, then StepUnanswered.
-    If Not Me.RatingScaleSteps.compareTo(ratingScaleProcessControlToCompare.RatingScaleSteps) Then
+    If Not Me.RatingScaleSteps.compareTo(ratingScaleProcessControlToCheck.RatingScaleSteps) Then
       Return False
     End If
 

@@ -41,35 +41,33 @@ Public Class RatingScaleSteps
 #End Region
 #Region "Methods"
     ''' <summary>
-    ''' Compares THIS with the RatingScalSteps 'ratingScaleStepsToCompare'
+    ''' Compares THIS with the RatingScaleSteps 'ratingScaleSteps'
     ''' </summary>
     ''' <param name="ratingScaleSteps"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function compareTo(ByVal ratingScaleSteps As RatingScaleSteps) As Boolean
 
-        Dim ratingScaleStepsToCompare As RatingScaleSteps = ratingScaleSteps
-
         Dim i As Integer
 
         ' Both RatingStep lists must be set. Equal counts keep the index loop inside both lists.
-        If Not Me.RatingStep.Count = ratingScaleStepsToCompare.RatingStep.Count Then
+        If Not Me.RatingStep.Count = ratingScaleSteps.RatingStep.Count Then
             Return False
         End If
 
         For i = 0 To Me.RatingStep.Count - 1
             ' Steps are compared by position, so the same steps in another order count as
             ' different. An item that is not a RatingScaleStep makes the cast throw.
-            Dim WRatingStep As RatingScaleStep = CType(Me.RatingStep(i), RatingScaleStep)
-            Dim tmpRatingStep As RatingScaleStep = CType(ratingScaleStepsToCompare.RatingStep(i), RatingScaleStep)
+            Dim ownStep As RatingScaleStep = CType(Me.RatingStep(i), RatingScaleStep)
+            Dim stepToCompare As RatingScaleStep = CType(ratingScaleSteps.RatingStep(i), RatingScaleStep)
 
-            If Not WRatingStep.compareTo(tmpRatingStep) Then
+            If Not ownStep.compareTo(stepToCompare) Then
                 Return False
             End If
         Next
 
         ' StepUnanswered must be set on this instance. It is compared only after all steps match.
-        If Not Me.StepUnanswered.compareTo(ratingScaleStepsToCompare.StepUnanswered) Then
+        If Not Me.StepUnanswered.compareTo(ratingScaleSteps.StepUnanswered) Then
             Return False
         End If
 

@@ -70,23 +70,22 @@ Public Class RatingStep
     ''' dictionaries. Both steps need StepColors with both colours and all three dictionaries set.
     ''' </summary>
     Public Function compareTo(ByVal ratingStepToCompare As RatingStep) As Boolean
-        Dim ratingStep1 As RatingStep = ratingStepToCompare
         If Not (RatingStepId = ratingStepToCompare.RatingStepId) Then Return False
         ' And evaluates all three channel comparisons; CompareTo = 0 is plain integer equality.
         If _
             Not _
-            ((StepColors.StepBackColor.Red.CompareTo(ratingStep1.StepColors.StepBackColor.Red) = 0) And _
-             (StepColors.StepBackColor.Green.CompareTo(ratingStep1.StepColors.StepBackColor.Green) = 0) And _
-             (StepColors.StepBackColor.Blue.CompareTo(ratingStep1.StepColors.StepBackColor.Blue) = 0)) _
+            ((StepColors.StepBackColor.Red.CompareTo(ratingStepToCompare.StepColors.StepBackColor.Red) = 0) And _
+             (StepColors.StepBackColor.Green.CompareTo(ratingStepToCompare.StepColors.StepBackColor.Green) = 0) And _
+             (StepColors.StepBackColor.Blue.CompareTo(ratingStepToCompare.StepColors.StepBackColor.Blue) = 0)) _
             Then Return False
         If _
             Not _
-            ((StepColors.StepForeColor.Red.CompareTo(ratingStep1.StepColors.StepForeColor.Red) = 0) And _
-             (StepColors.StepForeColor.Green.CompareTo(ratingStep1.StepColors.StepForeColor.Green) = 0) And _
-             (StepColors.StepForeColor.Blue.CompareTo(ratingStep1.StepColors.StepForeColor.Blue) = 0)) _
+            ((StepColors.StepForeColor.Red.CompareTo(ratingStepToCompare.StepColors.StepForeColor.Red) = 0) And _
+             (StepColors.StepForeColor.Green.CompareTo(ratingStepToCompare.StepColors.StepForeColor.Green) = 0) And _
+             (StepColors.StepForeColor.Blue.CompareTo(ratingStepToCompare.StepColors.StepForeColor.Blue) = 0)) _
             Then Return False
         'compare langdeptextsict of steps:
-        If Not (Acronym.Count = ratingStep1.Acronym.Count) Then Return False
+        If Not (Acronym.Count = ratingStepToCompare.Acronym.Count) Then Return False
         'check each entry for if it has a different text (muss so sein sonst stimmts mit der Reihenfolge nicht):
         Dim sortedKeysAcronymDict As SortedList = New SortedList
         ' SortedList orders by key, which makes the result independent of each dictionary's
@@ -94,53 +93,53 @@ Public Class RatingStep
         For Each de As DictionaryEntry In Acronym
             sortedKeysAcronymDict.Add(de.Key, de.Value)
         Next
-        Dim sortedKeysAcronymDict1 As SortedList = New SortedList
-        For Each de As DictionaryEntry In ratingStep1.Acronym
-            sortedKeysAcronymDict1.Add(de.Key, de.Value)
+        Dim sortedKeysAcronymDictToCompare As SortedList = New SortedList
+        For Each de As DictionaryEntry In ratingStepToCompare.Acronym
+            sortedKeysAcronymDictToCompare.Add(de.Key, de.Value)
         Next
         ' Entries are paired by position in key order; the keys and the LangText of each paired Lang
         ' value must both match.
         For it As Integer = 0 To sortedKeysAcronymDict.Count - 1
             ' Values must be Lang; any other type fails the DirectCast.
             Dim lt As Lang = DirectCast(sortedKeysAcronymDict.GetByIndex(it), Lang)
-            Dim lt1 As Lang = DirectCast(sortedKeysAcronymDict1.GetByIndex(it), Lang)
-            If Not sortedKeysAcronymDict.GetKey(it).Equals(sortedKeysAcronymDict1.GetKey(it)) Then Return False
-            If Not lt.ContentList.LangText.Equals(lt1.ContentList.LangText) Then Return False
+            Dim ltToCompare As Lang = DirectCast(sortedKeysAcronymDictToCompare.GetByIndex(it), Lang)
+            If Not sortedKeysAcronymDict.GetKey(it).Equals(sortedKeysAcronymDictToCompare.GetKey(it)) Then Return False
+            If Not lt.ContentList.LangText.Equals(ltToCompare.ContentList.LangText) Then Return False
         Next
         ' Same count check and position-wise text comparison as for Acronym.
-        If Not (Name.Count = ratingStep1.Name.Count) Then Return False
+        If Not (Name.Count = ratingStepToCompare.Name.Count) Then Return False
         'check each entry for if it has a different text (muss so sein sonst stimmts mit der Reihenfolge nicht):
         Dim sortedKeysNameDict As SortedList = New SortedList
         For Each de As DictionaryEntry In Name
             sortedKeysNameDict.Add(de.Key, de.Value)
         Next
-        Dim sortedKeysNameDict1 As SortedList = New SortedList
-        For Each de As DictionaryEntry In ratingStep1.Name
-            sortedKeysNameDict1.Add(de.Key, de.Value)
+        Dim sortedKeysNameDictToCompare As SortedList = New SortedList
+        For Each de As DictionaryEntry In ratingStepToCompare.Name
+            sortedKeysNameDictToCompare.Add(de.Key, de.Value)
         Next
         For it As Integer = 0 To sortedKeysNameDict.Count - 1
             Dim lt As Lang = DirectCast(sortedKeysNameDict.GetByIndex(it), Lang)
-            Dim lt1 As Lang = DirectCast(sortedKeysNameDict1.GetByIndex(it), Lang)
-            If Not sortedKeysNameDict.GetKey(it).Equals(sortedKeysNameDict1.GetKey(it)) Then Return False
-            If Not lt.ContentList.LangText.Equals(lt1.ContentList.LangText) Then Return False
+            Dim ltToCompare As Lang = DirectCast(sortedKeysNameDictToCompare.GetByIndex(it), Lang)
+            If Not sortedKeysNameDict.GetKey(it).Equals(sortedKeysNameDictToCompare.GetKey(it)) Then Return False
+            If Not lt.ContentList.LangText.Equals(ltToCompare.ContentList.LangText) Then Return False
         Next
         ' Description follows the same pattern; the step is equal only after all three text sets
         ' pass.
-        If Not (Description.Count = ratingStep1.Description.Count) Then Return False
+        If Not (Description.Count = ratingStepToCompare.Description.Count) Then Return False
         'check each entry for if it has a different text (muss so sein sonst stimmts mit der Reihenfolge nicht):
         Dim sortedKeysDescriptionDict As SortedList = New SortedList
         For Each de As DictionaryEntry In Description
             sortedKeysDescriptionDict.Add(de.Key, de.Value)
         Next
-        Dim sortedKeysDescriptionDict1 As SortedList = New SortedList
-        For Each de As DictionaryEntry In ratingStep1.Description
-            sortedKeysDescriptionDict1.Add(de.Key, de.Value)
+        Dim sortedKeysDescriptionDictToCompare As SortedList = New SortedList
+        For Each de As DictionaryEntry In ratingStepToCompare.Description
+            sortedKeysDescriptionDictToCompare.Add(de.Key, de.Value)
         Next
         For it As Integer = 0 To sortedKeysDescriptionDict.Count - 1
             Dim lt As Lang = DirectCast(sortedKeysDescriptionDict.GetByIndex(it), Lang)
-            Dim lt1 As Lang = DirectCast(sortedKeysDescriptionDict1.GetByIndex(it), Lang)
-            If Not sortedKeysDescriptionDict.GetKey(it).Equals(sortedKeysDescriptionDict1.GetKey(it)) Then Return False
-            If Not lt.ContentList.LangText.Equals(lt1.ContentList.LangText) Then Return False
+            Dim ltToCompare As Lang = DirectCast(sortedKeysDescriptionDictToCompare.GetByIndex(it), Lang)
+            If Not sortedKeysDescriptionDict.GetKey(it).Equals(sortedKeysDescriptionDictToCompare.GetKey(it)) Then Return False
+            If Not lt.ContentList.LangText.Equals(ltToCompare.ContentList.LangText) Then Return False
         Next
         Return True
     End Function
