@@ -112,7 +112,7 @@ Public NotInheritable Class XMLFileHandling
             Dim writingBuffer() As Byte = inStream.ToArray()
             Dim zipEntry As New ZipEntry(filename)
             zipEntry.DateTime = DateTime.Now
-            zipEntry.Size = CLng(inStream.Length)
+            zipEntry.Size = inStream.Length
             inStream.Close()
             crc.Reset()
             crc.Update(writingBuffer)
@@ -290,11 +290,8 @@ Public NotInheritable Class XMLFileHandling
     ''' <remarks></remarks>
     Public Shared Sub serializeObject(ByVal objectToSerialize As Object, ByVal writingPath As String, ByVal zippedAndEncrypted As Boolean)
         Try
-            '' First, serialise the object to a memory stream
-            Dim serializedStream As New MemoryStream
-
-            '' Serialise the object
-            serializedStream = serialiseObject(objectToSerialize)
+            '' Serialise the object to a memory stream
+            Dim serializedStream As MemoryStream = serialiseObject(objectToSerialize)
             '' Without zip and encryption the file is the plain XML
             If Not zippedAndEncrypted Then
                 File.WriteAllBytes(writingPath, serializedStream.ToArray())
@@ -315,8 +312,7 @@ Public NotInheritable Class XMLFileHandling
             End Using
 
         Catch ex As Exception
-            Dim msg As String = ""
-            msg = "Could not save the file. Please try again."
+            Dim msg As String = "Could not save the file. Please try again."
             msg &= Environment.NewLine & Environment.NewLine
             msg &= "Error detail: " & Environment.NewLine
             msg &= ex.Message
@@ -334,11 +330,8 @@ Public NotInheritable Class XMLFileHandling
     '''
     Public Shared Function serializeObject(ByVal objectToSerialize As Object) As MemoryStream
         Try
-            '' First, serialise the object to a memory stream
-            Dim serializedStream As New MemoryStream
-
-            '' Serialise the object
-            serializedStream = serialiseObject(objectToSerialize)
+            '' Serialise the object to a memory stream
+            Dim serializedStream As MemoryStream = serialiseObject(objectToSerialize)
             '' Zip the serialized stream
             Dim zippedStream As MemoryStream = doZipStream(serializedStream, "Assessment.xml")
             '' Encrypt the zipped stream
@@ -347,8 +340,7 @@ Public NotInheritable Class XMLFileHandling
 
             Return encryptedZippedStream
         Catch ex As Exception
-            Dim msg As String = ""
-            msg = "Could not save the file. Please try again."
+            Dim msg As String = "Could not save the file. Please try again."
             msg &= Environment.NewLine & Environment.NewLine
             msg &= "Error detail: " & Environment.NewLine
             msg &= ex.Message
@@ -408,10 +400,7 @@ Public NotInheritable Class XMLFileHandling
     '<summary>Deserialize the file into the object that was passed with possibly unzip and unencrypt in intermediate steps</summary>
     Public Shared Function deserializeObject(ByVal deserializedObject As Object, ByVal stringReader As StringReader) As Object
 
-        deserializedObject = deserialiseObject(deserializedObject, _
-                 stringReader)
-
-        Return deserializedObject
+        Return deserialiseObject(deserializedObject, stringReader)
     End Function
 
 #End Region
