@@ -247,7 +247,7 @@ Namespace Charting
             reader.Read()
             reader.MoveToContent()
 
-            Dim O As AssessmentChartsListEntry
+            Dim entry As AssessmentChartsListEntry
 
             Do While Not reader.EOF
 
@@ -255,9 +255,9 @@ Namespace Charting
                 ' normally the wrapper's end tag. Renaming the class breaks this match.
                 If reader.Name <> "AssessmentChartsListEntry" Then Exit Do
 
-                O = HashtableSerializer.Deserialize(reader)
+                entry = HashtableSerializer.Deserialize(reader)
                 ' Read entries are added to any already held.
-                Add(O.Key, O.Value)
+                Add(entry.Key, entry.Value)
                 reader.MoveToContent()
             Loop
 

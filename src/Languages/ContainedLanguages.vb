@@ -197,7 +197,7 @@ Namespace Languages
             reader.Read()
             reader.MoveToContent()
 
-            Dim O As LanguageListEntry
+            Dim entry As LanguageListEntry
 
             Do While Not reader.EOF
 
@@ -206,9 +206,9 @@ Namespace Languages
                 ' together.
                 If reader.Name <> "LanguageListEntry" Then Exit Do
 
-                O = HashtableSerializer.Deserialize(reader)
+                entry = HashtableSerializer.Deserialize(reader)
                 ' Read entries are added to any already held, not substituted for them.
-                Add(O.Key, O.Value)
+                Add(entry.Key, entry.Value)
                 reader.MoveToContent()
             Loop
 

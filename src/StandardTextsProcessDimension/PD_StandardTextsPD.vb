@@ -597,7 +597,7 @@ Namespace StandardTextsProcessDimension
 				reader.Read()
 				Return
 			End If
-			Dim listEnty As ProcessObjectListEntry
+			Dim listEntry As ProcessObjectListEntry
 			' Steps past the container's start tag. MoveToContent then skips whitespace and
 			' comments up to the first child.
 			reader.Read()
@@ -607,8 +607,8 @@ Namespace StandardTextsProcessDimension
 			While (Not reader.EOF) AndAlso (reader.Name = "ProcessObjectListEntry")
 				' Deserialize consumes the whole entry element and leaves the reader on the node
 				' after it.
-				listEnty = CType(HashtableSerializer.Deserialize(reader), ProcessObjectListEntry)
-				Me.Add(listEnty.Key, listEnty.Value)
+				listEntry = CType(HashtableSerializer.Deserialize(reader), ProcessObjectListEntry)
+				Me.Add(listEntry.Key, listEntry.Value)
 				reader.MoveToContent()
 			End While
 			' Consumes the container's end tag so the caller continues after this dictionary.

@@ -503,13 +503,13 @@ Namespace UserFieldDefinitions
 				reader.Read()
 				Return
 			End If
-			Dim listEnty As UserFieldsListEntry
+			Dim listEntry As UserFieldsListEntry
 			reader.Read()
 			reader.MoveToContent()
 			' A child with any other name ends the loop, and ReadEndElement below then throws.
 			While (Not reader.EOF) AndAlso (reader.Name = "UserFieldsListEntry")
-				listEnty = CType(HashtableSerializer.Deserialize(reader), UserFieldsListEntry)
-				Me.Add(listEnty.Key, listEnty.Value)
+				listEntry = CType(HashtableSerializer.Deserialize(reader), UserFieldsListEntry)
+				Me.Add(listEntry.Key, listEntry.Value)
 				reader.MoveToContent()
 			End While
 			' Consumes the container's end tag so the caller continues after this dictionary.
