@@ -133,4 +133,3 @@ Public Class SerializableHashtableDictionary
 #End Region
 
 End Class 'End of class SerializableHashtableDictionary
-'   End of GeneralTabSupportVB
